@@ -17,7 +17,7 @@ Module Logs
     ''' </summary>
     Public Sub WriteLog(ByVal Text As String)
         Dim Line As String = Format(Now, "yyyy-MM-dd HH:mm:ss") & " " & Text
-        My.Computer.FileSystem.WriteAllText(FullLogFileName(strLogFileName), Line & vbNewLine, True)
+        System.IO.File.AppendAllText(FullLogFileName(strLogFileName), Line & vbNewLine)
 
         For Each OpenForm As Form In Application.OpenForms
             If TypeOf OpenForm Is frmProgress Then
@@ -41,7 +41,7 @@ Module Logs
     End Sub
 
     Public Sub ClearLog()
-        My.Computer.FileSystem.WriteAllText(FullLogFileName(strLogFileName), "", False)
+        System.IO.File.WriteAllText(FullLogFileName(strLogFileName), "")
     End Sub
 
 End Module

@@ -1059,8 +1059,8 @@ Module MobileHelp
         WriteLogDebug(2, "Copying BMP files to: " & EPUBContentFolder)
         EPUBCopyFilesWildcard(PublishingFolder, EPUBContentFolder, "*.bmp", "image/bmp")
         WriteLogDebug(2, "Copying CSS files to: " & EPUBContentFolder)
-        ' File matching on Windows ignores case, so this also picks up .css files.
-        EPUBCopyFilesWildcard(PublishingFolder, EPUBContentFolder, "*.CSS", "text/css")
+        ' File patterns are case-sensitive outside Windows, so the lower-case name is matched.
+        EPUBCopyFilesWildcard(PublishingFolder, EPUBContentFolder, "*.css", "text/css")
         WriteLogDebug(2, "Copying topic files (HTML) to: " & EPUBContentFolder)
 
         Dim FileName, manifestId As String
@@ -1346,7 +1346,7 @@ Module MobileHelp
         ' Update mode adds everything else from the ePUB folder. The exclusion leaves the stored
         ' mimetype entry untouched. Neither exit code is checked: a failed zip only shows up when
         ' the copy below finds no archive and the error handler logs it.
-        ZipargString = "u """ & EPUBZipFile & """ """ & EPUBFolder & "*"" " & "-x!mimetype"""
+        ZipargString = "u """ & EPUBZipFile & """ """ & EPUBFolder & "*"" " & "-x!mimetype"
         WriteLogDebug(2, "Command: " & ZipExe)
         WriteLogDebug(2, "ZIP Arguments: " & ZipargString)
         lRetCode = CallExternalProcess(ZipCommand, ZipargString, 1)
@@ -1458,9 +1458,9 @@ ZipError:
                         Exit Function
                     End If
                 End If
-                ' A process reported as not responding is killed at once, without waiting for the
-                ' timeout.
-                If Prcs.Responding = False Then
+                ' A process with a main window that is reported as not responding is killed at
+                ' once, without waiting for the timeout. One without a window counts as responding.
+                If Prcs.MainWindowHandle <> IntPtr.Zero AndAlso Prcs.Responding = False Then
                     WriteLog("Task is not responding. Killing task.")
                     Prcs.Kill()
                     CallExternalProcess = -1
@@ -1693,7 +1693,7 @@ RunTimeError:
         WriteLogDebug(2, "Copying BMP files to: " & MHFolder)
         CopyFilesWildcard(PublishingFolder, MHFolder, "*.bmp")
         WriteLogDebug(2, "Copying CSS files to: " & MHFolder)
-        CopyFilesWildcard(PublishingFolder, MHFolder, "*.CSS")
+        CopyFilesWildcard(PublishingFolder, MHFolder, "*.css")
         WriteLogDebug(2, "Copying topic files (HTML) to: " & MHFolder)
 
         Dim FileName, JumpTopFileName, JumpTopFile As String
