@@ -230,7 +230,7 @@ Public Class frmMain
     Private Sub FindLogFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindLogFileToolStripMenuItem.Click
         ' The "/select," switch opens the log folder in Explorer with the log file already
         ' highlighted.
-        System.Diagnostics.Process.Start("explorer.exe", "/select," & Logs.FullLogFileName(Logs.strLogFileName))
+        System.Diagnostics.Process.Start("explorer.exe", "/select,""" & Logs.FullLogFileName(Logs.strLogFileName) & """")
     End Sub
 
     Private Sub LicenceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenceToolStripMenuItem.Click

@@ -14,7 +14,9 @@ Namespace VBScript_RegExp_55
             Return New System.Text.RegularExpressions.Regex(Pattern, If(IgnoreCase, System.Text.RegularExpressions.RegexOptions.IgnoreCase, System.Text.RegularExpressions.RegexOptions.None))
         End Function
 
+        ' Like the COM library, Execute and Replace take a Nothing source string as "".
         Public Function Execute(ByVal SourceString As String) As MatchCollection
+            If SourceString Is Nothing Then SourceString = ""
             Dim Found As New List(Of Match)
             Dim ThisMatch As System.Text.RegularExpressions.Match = GetRegex().Match(SourceString)
             Do While ThisMatch.Success
@@ -26,6 +28,7 @@ Namespace VBScript_RegExp_55
         End Function
 
         Public Function Replace(ByVal SourceString As String, ByVal ReplaceString As String) As String
+            If SourceString Is Nothing Then SourceString = ""
             Return GetRegex().Replace(SourceString, ReplaceString, If([Global], -1, 1))
         End Function
 

@@ -39,4 +39,29 @@ Public Class MainFormTests
         Assert.False(Main.pnlCreateEPub.Visible)
     End Sub
 
+    <Fact>
+    Public Sub FindLogFileShowsTheJobsLogInExplorer()
+        Dim Folder As String = Book.NewBook()
+        Book.License(AvailFunctions.MobileHelp)
+        MobileHelp.Main(Folder, False, True, False, False)
+        ' explorer.exe is looked up in the current folder: here a script that records its arguments.
+        Dim Explorer As String = Path.Combine(Path.GetDirectoryName(Folder), "explorer.exe")
+        File.WriteAllText(Explorer, "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > args.tmp && mv args.tmp args.txt" & vbLf)
+        Process.Start("chmod", "+x """ & Explorer & """").WaitForExit()
+        Dim Current As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Path.GetDirectoryName(Folder)
+        Try
+            renvotor.My.MyProject.Forms.frmMain.FindLogFileToolStripMenuItem.PerformClick()
+            Dim Args As String = Path.Combine(Path.GetDirectoryName(Folder), "args.txt")
+            Dim Waited As Integer = 0
+            Do Until File.Exists(Args) OrElse Waited > 100
+                Threading.Thread.Sleep(100)
+                Waited += 1
+            Loop
+            Assert.Equal("/select," & Folder & "\Guide.log", File.ReadAllText(Args))
+        Finally
+            Environment.CurrentDirectory = Current
+        End Try
+    End Sub
+
 End Class

@@ -115,6 +115,18 @@ Public Class PublishingTests
     End Sub
 
     <Fact>
+    Public Sub PageWrittenOnOneLineIsPublishedWithAnEmptyBody()
+        Dim Folder As String = Book.NewBook()
+        ' The body pattern takes such a page's body as empty, and Replace turns "" into Nothing.
+        File.WriteAllText(Path.Combine(Folder, "cover.htm"), "<html><head><title>Cover</title></head><body><p><img src=""pic.png"" width=""90"" height=""120"" alt=""Cover picture""></p></body></html>")
+        Book.License(AvailFunctions.Ebooks Or AvailFunctions.MobileHelp)
+        MobileHelp.Main(Folder, True, True, False, False)
+
+        Assert.True(File.Exists(Path.Combine(Folder, "Guide.epub")))
+        Assert.True(File.Exists(Path.Combine(Folder, "mobile", "index.htm")))
+    End Sub
+
+    <Fact>
     Public Sub TrialLicenceMarksTopicPagesOnly()
         Dim Folder As String = Book.NewBook()
         Book.License(AvailFunctions.Ebooks, Trial:=True)
