@@ -45,14 +45,15 @@ Public Class MainFormTests
         Book.License(AvailFunctions.MobileHelp)
         MobileHelp.Main(Folder, False, True, False, False)
         ' explorer.exe is looked up in the current folder: here a script that records its arguments.
-        Dim Explorer As String = Path.Combine(Path.GetDirectoryName(Folder), "explorer.exe")
+        Dim Books As String = Path.GetDirectoryName(Folder)
+        Dim Explorer As String = Path.Combine(Books, "explorer.exe")
         File.WriteAllText(Explorer, "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > args.tmp && mv args.tmp args.txt" & vbLf)
         Process.Start("chmod", "+x """ & Explorer & """").WaitForExit()
         Dim Current As String = Environment.CurrentDirectory
-        Environment.CurrentDirectory = Path.GetDirectoryName(Folder)
+        Environment.CurrentDirectory = Books
         Try
             renvotor.My.MyProject.Forms.frmMain.FindLogFileToolStripMenuItem.PerformClick()
-            Dim Args As String = Path.Combine(Path.GetDirectoryName(Folder), "args.txt")
+            Dim Args As String = Path.Combine(Books, "args.txt")
             Dim Waited As Integer = 0
             Do Until File.Exists(Args) OrElse Waited > 100
                 Threading.Thread.Sleep(100)
