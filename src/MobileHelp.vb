@@ -2,8 +2,8 @@ Imports System.IO
 
 ''' <summary>
 ''' All state lives in the module. Main resets the metadata lists and flags for each run, but
-''' DefaultExtension, MHHasPHPRestrict, MHPHPRestrictCode and BatchFileString carry over between
-''' runs in one process.
+''' DefaultExtension, MHPHPRestrictCode and BatchFileString carry over between runs in one
+''' process.
 ''' </summary>
 Module MobileHelp
 
@@ -128,6 +128,7 @@ Module MobileHelp
         HasCover = False
         HasIndex = False
         HasCustomStyleSheet = False
+        MHHasPHPRestrict = False
         EPUBUseAITStylesheet = UseAITCSS
         EPUBIncludeIndex = IncludeIndex
 
@@ -828,11 +829,6 @@ Module MobileHelp
             ' toc.ncx and toc.htm. Cover, index and metadata topics are handled separately.
             If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc And ThisTopic.Level <= TOCLevelLimit And Not Trim(ThisTopic.Heading) = "" Then
                 BookTopicsLimited.Add(kvp.Key, ThisTopic)
-                ' No deeper entries are kept past the depth limit, so a navPoint at the limit must
-                ' close straight after its label instead of waiting for children.
-                If ThisTopic.Level = TOCLevelLimit Then
-                    ThisTopic.HasChildren = False
-                End If
                 ' Play order is per file, not per entry, so entries pointing into the same file
                 ' share one number. E.g. a.htm, a.htm#s1 and b.htm get 3, 3 and 4.
                 If Not PlayOrder.ContainsKey(GetBaseHREF(ThisTopic.HREF)) Then
@@ -865,8 +861,9 @@ Module MobileHelp
             EPUBTocFile.WriteLine(StrDup(ThisTopic.Level, vbTab) & "	</navLabel>")
             EPUBTocFile.WriteLine(StrDup(ThisTopic.Level, vbTab) & "	<content src=""content/" & GetBaseHREF(ThisTopic.HREF) & """/>")
             ' Entries with children stay open so that later, deeper entries nest inside them. The
-            ' closing tag comes when the level drops or after the loop.
-            If Not ThisTopic.HasChildren Then
+            ' closing tag comes when the level drops or after the loop. No deeper entries are kept
+            ' past the depth limit, so a navPoint at the limit closes straight after its label.
+            If Not ThisTopic.HasChildren Or ThisTopic.Level = TOCLevelLimit Then
                 EPUBTocFile.WriteLine(StrDup(ThisTopic.Level, vbTab) & "</navPoint>")
             End If
 
@@ -999,11 +996,14 @@ Module MobileHelp
 
         WriteLogDebug(2, "Adding TOC to spine")
         EPUBmetadataopfFile.WriteLine("		<itemref idref=""item_toc"" />")
-        ' Spine order follows the TOC file order. Only entries that start a page are listed, and
-        ' their idref must match the item_<code> id given in EPUBCopyContentFiles.
+        ' Spine order follows the TOC file order. Only entries that start a page are listed, each
+        ' file once, and their idref must match the item_<code> id given in EPUBCopyContentFiles
+        ' by the file's first entry.
+        Dim SpineFiles As New List(Of String)
         For Each kvp As KeyValuePair(Of Integer, Topic) In BookTopics
             ThisTopic = kvp.Value
-            If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc And ThisTopic.StartNewPage Then
+            If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc And ThisTopic.StartNewPage AndAlso Not SpineFiles.Contains(ThisTopic.HREF) Then
+                SpineFiles.Add(ThisTopic.HREF)
                 WriteLogDebug(2, "Adding topic to spine: " & ThisTopic.HREF & " (" & ThisTopic.Code & ")")
                 EPUBmetadataopfFile.WriteLine("		<itemref idref=""item_" & ThisTopic.Code & """ />")
             End If
@@ -1592,7 +1592,7 @@ RunTimeError:
         IndexFile.WriteLine("	</div><!-- /content -->")
         IndexFile.WriteLine("	<div data-role=""footer"">")
         IndexFile.WriteLine("		<div data-role=""controlgroup"" data-type=""horizontal"" class=""ui-btn-left"" >")
-        IndexFile.WriteLine("			<a href=""index.htm#search"" data-role=""button"" data-icon=""search"" data-iconpos=""notext""></a>")
+        IndexFile.WriteLine("			<a href=""index." & DefaultExtension & "#search"" data-role=""button"" data-icon=""search"" data-iconpos=""notext""></a>")
         IndexFile.WriteLine("		<a href=""jumpto." & DefaultExtension & """ data-role=""button"" data-rel=""dialog"" data-transition=""slideup"">Jump to...</a>")
 
         IndexFile.WriteLine("		</div><!-- /page -->")
@@ -1622,7 +1622,7 @@ RunTimeError:
                 IndexFile.WriteLine("	</div><!-- /content -->")
                 IndexFile.WriteLine("	<div data-role=""footer"">")
                 IndexFile.WriteLine("		<div data-role=""controlgroup"" data-type=""horizontal"" class=""ui-btn-left"" >")
-                IndexFile.WriteLine("			<a href=""index.htm#search"" data-role=""button"" data-icon=""search"" data-iconpos=""notext""></a>")
+                IndexFile.WriteLine("			<a href=""index." & DefaultExtension & "#search"" data-role=""button"" data-icon=""search"" data-iconpos=""notext""></a>")
                 IndexFile.WriteLine("		<a href=""jumpto." & DefaultExtension & """ data-role=""button"" data-rel=""dialog"" data-transition=""slideup"">Jump to...</a>")
 
                 IndexFile.WriteLine("		</div><!-- /page -->")
@@ -1635,7 +1635,7 @@ RunTimeError:
         IndexFile.WriteLine("<div data-role=""page"" id=""search"" data-add-back-btn=""true"">")
         IndexFile.WriteLine("	<div data-role=""header"">")
         IndexFile.WriteLine("		<h1>Tasks</h1>")
-        IndexFile.WriteLine("		<a href=""index.htm"" data-icon=""home"" class=""ui-btn-right"">Home</a>")
+        IndexFile.WriteLine("		<a href=""index." & DefaultExtension & """ data-icon=""home"" class=""ui-btn-right"">Home</a>")
         IndexFile.WriteLine("	</div><!-- /header -->")
         IndexFile.WriteLine("	<div data-role=""content"" id=""one"">")
         IndexFile.WriteLine("		<h1>Search</h1>")
@@ -1645,7 +1645,7 @@ RunTimeError:
         IndexFile.WriteLine("		</div>")
         IndexFile.WriteLine("	</div><!-- /content -->")
         IndexFile.WriteLine("	<div data-role=""footer"">")
-        IndexFile.WriteLine("		<a class=""ui-btn-left"" href=""jumpto.htm"" data-rel=""dialog"" data-transition=""slideup"">Jump to...</a>")
+        IndexFile.WriteLine("		<a class=""ui-btn-left"" href=""jumpto." & DefaultExtension & """ data-rel=""dialog"" data-transition=""slideup"">Jump to...</a>")
         IndexFile.WriteLine("		<h4></h4>")
         IndexFile.WriteLine("	</div><!-- /footer -->")
         IndexFile.WriteLine("</div><!-- /page one -->")
@@ -1712,8 +1712,8 @@ RunTimeError:
         Next
 
         WriteLogDebug(2, "Copying book's index file (indexpage.htm/html/php): " & MHFolder)
-        ' The book's index page is always processed, using the extension from the last HTML/PHP
-        ' lookup.
+        ' The book's index page is processed when it exists, using the extension from the last
+        ' HTML/PHP lookup.
         FileName = GetBaseHREF("indexpage." & DefaultExtension)
         JumpTopFileName = PublishingFolder & SearchJsonFilename
         JumpTopFile = MHFolder & SearchJsonFilename
@@ -1722,8 +1722,10 @@ RunTimeError:
         ' throws without it.
         My.Computer.FileSystem.CopyFile(JumpTopFileName, JumpTopFile, True)
 
-        WriteLogDebug(2, "Processing file: " & FileName)
-        MHrocessAndCopyHTMLFiles(FileName, "Index")
+        If My.Computer.FileSystem.FileExists(PublishingFolder & FileName) Then
+            WriteLogDebug(2, "Processing file: " & FileName)
+            MHrocessAndCopyHTMLFiles(FileName, "Index")
+        End If
 
         JumpTopFileName = PublishingFolder & PHPRestrictFile
         JumpTopFile = MHFolder & PHPRestrictFile
@@ -1762,7 +1764,7 @@ RunTimeError:
         Dim Matches As VBScript_RegExp_55.MatchCollection
         ' Matches only when the file begins with <?php, and runs to the first ?>. The result is
         ' also kept module-wide for the home page.
-        Dim Pattern As String = "(^<\?php.*[\w\W]*?\?>)"
+        Dim Pattern As String = "(^<\?php[\w\W]*?\?>)"
         WriteLogDebug(3, "Pattern String: " & Pattern)
         RegExpr.Pattern = Pattern
         Matches = RegExpr.Execute(TopicHTML)
@@ -1820,7 +1822,7 @@ RunTimeError:
         TopicFile.WriteLine("		</div><!-- /content -->")
         TopicFile.WriteLine("		<div data-role=""footer"">")
         TopicFile.WriteLine("		<div data-role=""controlgroup"" data-type=""horizontal"" class=""ui-btn-left"" >")
-        TopicFile.WriteLine("			<a href=""index.htm#search"" data-role=""button"" data-icon=""search"" data-iconpos=""notext""></a>")
+        TopicFile.WriteLine("			<a href=""index." & DefaultExtension & "#search"" data-role=""button"" data-icon=""search"" data-iconpos=""notext""></a>")
         TopicFile.WriteLine("		<a href=""jumpto." & DefaultExtension & """ data-role=""button"" data-rel=""dialog"" data-transition=""slideup"">Jump to...</a>")
 
         TopicFile.WriteLine("		</div><!-- /page -->")

@@ -63,8 +63,7 @@ Public Class dlgOptions
     Private Sub btnBrowseLogFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseLogFolder.Click
 
         If txtLogFolder.Text = "" Then dlgLogFolderBrowser.SelectedPath = "x:\"
-        dlgLogFolderBrowser.ShowDialog()
-        txtLogFolder.Text = dlgLogFolderBrowser.SelectedPath
+        If dlgLogFolderBrowser.ShowDialog() = DialogResult.OK Then txtLogFolder.Text = dlgLogFolderBrowser.SelectedPath
     End Sub
 
     Private Sub dlgLogFolderBrowser_HelpRequest(ByVal sender As Object, ByVal e As System.EventArgs) Handles dlgLogFolderBrowser.HelpRequest

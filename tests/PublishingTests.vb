@@ -127,6 +127,41 @@ Public Class PublishingTests
     End Sub
 
     <Fact>
+    Public Sub TocRowsSharingAPageOrPassingTheDepthLimitKeepBothOutputsWhole()
+        Dim Folder As String = Book.NewBook()
+        ' b.htm is a page twice, and Details, at the depth limit, has a child below it.
+        File.WriteAllText(Path.Combine(Folder, "toc.json"), "[{""title"": ""Getting Started"", ""href"": ""a.htm"", ""children"": [{""title"": ""Installing"", ""href"": ""b.htm"", ""children"": [" &
+                          "{""title"": ""Details"", ""href"": ""b.htm#d"", ""children"": [{""title"": ""Deeper"", ""href"": ""b.htm#e""}]}]}]}, {""title"": ""Installing again"", ""href"": ""b.htm""}]")
+        Book.License(AvailFunctions.Ebooks Or AvailFunctions.MobileHelp)
+        MobileHelp.Main(Folder, True, True, False, False)
+
+        Using Epub As ZipArchive = ZipFile.OpenRead(Path.Combine(Folder, "Guide.epub"))
+            Assert.Equal({"item_toc", "item_1", "item_2"}, Book.Xml(Epub, "metadata.opf").Descendants(Opf + "itemref").Select(Function(Item) Item.@idref))
+            Assert.Empty(Book.Xml(Epub, "toc.ncx").Descendants(Ncx + "navPoint").Single(Function(Point) Point.Element(Ncx + "navLabel").Value = "Details").Elements(Ncx + "navPoint"))
+        End Using
+        Assert.Contains("<a href=""#topics3"">", File.ReadAllText(Path.Combine(Folder, "mobile", "index.htm")))
+    End Sub
+
+    <Fact>
+    Public Sub MobileHelpForAPhpBookWithoutAnIndexPageLinksItsOwnHomePage()
+        Dim Folder As String = Book.NewBook()
+        File.Delete(Path.Combine(Folder, "indexpage.htm"))
+        For Each Name As String In {"index", "basicmetadata", "rolemetadata"}
+            File.Move(Path.Combine(Folder, Name & ".htm"), Path.Combine(Folder, Name & ".php"))
+        Next
+        File.WriteAllText(Path.Combine(Folder, "toc.json"), File.ReadAllText(Path.Combine(Folder, "toc.json")).Replace("metadata.htm", "metadata.php"))
+        Book.License(AvailFunctions.MobileHelp)
+        MobileHelp.Main(Folder, False, True, False, False)
+
+        Dim Mobile As String = Path.Combine(Folder, "mobile")
+        Dim Home As String = File.ReadAllText(Path.Combine(Mobile, "index.php"))
+        Assert.Contains("<a href=""index.php#search""", Home)
+        Assert.DoesNotContain("index.htm", Home)
+        Assert.DoesNotContain("index.htm", File.ReadAllText(Path.Combine(Mobile, "b.htm")))
+        Assert.True(File.Exists(Path.Combine(Mobile, "jumpto.php")))
+    End Sub
+
+    <Fact>
     Public Sub TrialLicenceMarksTopicPagesOnly()
         Dim Folder As String = Book.NewBook()
         Book.License(AvailFunctions.Ebooks, Trial:=True)
