@@ -37,7 +37,7 @@ Module MobileHelp
     Private PublishingFolder As String
     Private TmpFolderName As String
     Private HasCover, HasIndex As Boolean
-    Private HasBasicMetadata, HasRoleMeatadata, HasCustomStyleSheet As Boolean
+    Private HasBasicMetadata, HasRoleMetadata, HasCustomStyleSheet As Boolean
     ''' <summary>
     ''' Holds the first entry per lower-case name and is used for presence checks. BasicMetadata and
     ''' RoleMetadata keep every entry, in the order written to metadata.opf.
@@ -124,7 +124,7 @@ Module MobileHelp
         RoleMetadata = New List(Of Metadata)
         EPUBBookIdentifier = ""
         HasBasicMetadata = False
-        HasRoleMeatadata = False
+        HasRoleMetadata = False
         HasCover = False
         HasIndex = False
         HasCustomStyleSheet = False
@@ -144,7 +144,7 @@ Module MobileHelp
         WriteLogDebug(2, "Calling LoadTOCCSV")
         LoadTOCCSV()
         ' GetMetaData must run after LoadTOCCSV. LoadTOCCSV sets HasBasicMetadata and
-        ' HasRoleMeatadata when the TOC lists a metadata topic. Called earlier, both tables would
+        ' HasRoleMetadata when the TOC lists a metadata topic. Called earlier, both tables would
         ' be skipped and only the defaults would be used.
         GetMetaData(PublishEPUB)
 
@@ -153,7 +153,7 @@ Module MobileHelp
             ' Each output needs its own licensed function. One output can be produced while the
             ' other is refused.
             If frmMain.ApplicationLicence.AccessToFunction(frmMain.ApplicationLicence.FunctionMatrix, AvailFunctions.Ebooks) = True Then
-                EUPBPublish()
+                EPUBPublish()
             Else
                 WriteLogDebug(1, "ERROR: Invalid licence. Cannot publish to ePUB.")
             End If
@@ -195,13 +195,13 @@ Module MobileHelp
         If HasBasicMetadata Then
             Dim MetadataFile As String = GetHTMLorPHPFile(PublishingFolder & "\" & BasicMetadataFileName)
             WriteLogDebug(1, "Reading Basic Metadata file: " & MetadataFile)
-            Dim CSSFile As System.IO.StreamReader = New System.IO.StreamReader(MetadataFile)
-            TopicHTML = CSSFile.ReadToEnd()
-            CSSFile.Close()
+            Dim FileReader As System.IO.StreamReader = New System.IO.StreamReader(MetadataFile)
+            TopicHTML = FileReader.ReadToEnd()
+            FileReader.Close()
 
             Dim Pattern As String
             Dim HTMLTable As String
-            Dim HTMTableMatches As VBScript_RegExp_55.MatchCollection
+            Dim HTMLTableMatches As VBScript_RegExp_55.MatchCollection
             Dim TableMatch As VBScript_RegExp_55.Match
             Dim Matches As VBScript_RegExp_55.MatchCollection
 
@@ -210,11 +210,11 @@ Module MobileHelp
             Pattern = "<table class=""tableintopic"".*?>([\s\S]*?)</table>"
             WriteLogDebug(3, "Pattern String: " & Pattern)
             RegExpr.Pattern = Pattern
-            HTMTableMatches = RegExpr.Execute(TopicHTML)
-            If HTMTableMatches.Count < 1 Then
+            HTMLTableMatches = RegExpr.Execute(TopicHTML)
+            If HTMLTableMatches.Count < 1 Then
                 HasBasicMetadata = False
             Else
-                TableMatch = HTMTableMatches.Item(0)
+                TableMatch = HTMLTableMatches.Item(0)
                 HTMLTable = TableMatch.SubMatches(0)
 
                 Dim sName, sValue, sFileAs As String
@@ -290,28 +290,28 @@ Module MobileHelp
             WriteLogDebug(1, "INFORMATION: No Basic Metadata file: " & BasicMetadataFileName)
         End If
 
-        If HasRoleMeatadata Then
+        If HasRoleMetadata Then
             Dim MetadataFile As String = GetHTMLorPHPFile(PublishingFolder & "\" & RoleMetadataFileName)
             WriteLogDebug(1, "Reading Role Metadata file: " & MetadataFile)
 
-            Dim CSSFile As System.IO.StreamReader = New System.IO.StreamReader(MetadataFile)
-            TopicHTML = CSSFile.ReadToEnd()
-            CSSFile.Close()
+            Dim FileReader As System.IO.StreamReader = New System.IO.StreamReader(MetadataFile)
+            TopicHTML = FileReader.ReadToEnd()
+            FileReader.Close()
 
             Dim Pattern As String
             Dim HTMLTable As String
-            Dim HTMTableMatches As VBScript_RegExp_55.MatchCollection
+            Dim HTMLTableMatches As VBScript_RegExp_55.MatchCollection
             Dim TableMatch As VBScript_RegExp_55.Match
             Dim Matches As VBScript_RegExp_55.MatchCollection
 
             Pattern = "<table class=""tableintopic"".*?>([\s\S]*?)</table>"
             WriteLogDebug(3, "Pattern String: " & Pattern)
             RegExpr.Pattern = Pattern
-            HTMTableMatches = RegExpr.Execute(TopicHTML)
-            If HTMTableMatches.Count < 1 Then
-                HasRoleMeatadata = False
+            HTMLTableMatches = RegExpr.Execute(TopicHTML)
+            If HTMLTableMatches.Count < 1 Then
+                HasRoleMetadata = False
             Else
-                TableMatch = HTMTableMatches.Item(0)
+                TableMatch = HTMLTableMatches.Item(0)
                 HTMLTable = TableMatch.SubMatches(0)
                 WriteLogDebug(3, "File contents: " & HTMLTable)
 
@@ -373,9 +373,9 @@ Module MobileHelp
             If Not My.Computer.FileSystem.FileExists(sIndexFile) Then
                 WriteLogDebug(1, "WARNING: Published index.htm/html/php file not found.")
             Else
-                Dim CSSFile As System.IO.StreamReader = New System.IO.StreamReader(sIndexFile)
-                TopicHTML = CSSFile.ReadToEnd()
-                CSSFile.Close()
+                Dim FileReader As System.IO.StreamReader = New System.IO.StreamReader(sIndexFile)
+                TopicHTML = FileReader.ReadToEnd()
+                FileReader.Close()
 
                 RegExpr = New VBScript_RegExp_55.RegExp
                 RegExpr.IgnoreCase = True
@@ -578,14 +578,14 @@ Module MobileHelp
                     ThisTopic.TopicType = Topic.TopicTypeCode.BasicMetadata
                 ElseIf PublishingFolder & "\" & ThisTopic.HREF = GetHTMLorPHPFile(PublishingFolder & "\" & RoleMetadataFileName) Then
                     WriteLogDebug(1, "Book has Role Metadaa file")
-                    HasRoleMeatadata = True
+                    HasRoleMetadata = True
                     ThisTopic.TopicType = Topic.TopicTypeCode.RoleMetadata
                 ElseIf ThisTopic.HREF = CoverFileName Then
                     WriteLogDebug(1, "Book has Cover file")
                     ThisTopic.TopicType = Topic.TopicTypeCode.Cover
                     HasCover = True
                 Else
-                    ThisTopic.TopicType = Topic.TopicTypeCode.Toipc
+                    ThisTopic.TopicType = Topic.TopicTypeCode.Topic
                 End If
 
                 BookTopics.Add(arrCSV(0), ThisTopic)
@@ -685,7 +685,7 @@ Module MobileHelp
     ''' writes toc.htm into the content folder, and both must exist before the zip is built. A
     ''' failed opf or ncx step stops before zipping.
     ''' </summary>
-    Public Sub EUPBPublish()
+    Public Sub EPUBPublish()
         EPUBManifest = New Dictionary(Of String, String)
         ' Media items are numbered from media_1.
         EPUBManifestCount = 1
@@ -827,7 +827,7 @@ Module MobileHelp
             ThisTopic = kvp.Value
             ' Only normal topics with a visible heading, at level TOCLevelLimit or above, go into
             ' toc.ncx and toc.htm. Cover, index and metadata topics are handled separately.
-            If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc And ThisTopic.Level <= TOCLevelLimit And Not Trim(ThisTopic.Heading) = "" Then
+            If ThisTopic.TopicType = Topic.TopicTypeCode.Topic And ThisTopic.Level <= TOCLevelLimit And Not Trim(ThisTopic.Heading) = "" Then
                 BookTopicsLimited.Add(kvp.Key, ThisTopic)
                 ' Play order is per file, not per entry, so entries pointing into the same file
                 ' share one number. E.g. a.htm, a.htm#s1 and b.htm get 3, 3 and 4.
@@ -1002,7 +1002,7 @@ Module MobileHelp
         Dim SpineFiles As New List(Of String)
         For Each kvp As KeyValuePair(Of Integer, Topic) In BookTopics
             ThisTopic = kvp.Value
-            If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc And ThisTopic.StartNewPage AndAlso Not SpineFiles.Contains(ThisTopic.HREF) Then
+            If ThisTopic.TopicType = Topic.TopicTypeCode.Topic And ThisTopic.StartNewPage AndAlso Not SpineFiles.Contains(ThisTopic.HREF) Then
                 SpineFiles.Add(ThisTopic.HREF)
                 WriteLogDebug(2, "Adding topic to spine: " & ThisTopic.HREF & " (" & ThisTopic.Code & ")")
                 EPUBmetadataopfFile.WriteLine("		<itemref idref=""item_" & ThisTopic.Code & """ />")
@@ -1070,7 +1070,7 @@ Module MobileHelp
             FileName = GetBaseHREF(ThisTopic.HREF)
             ' Keyed by file name, so a file reached by several TOC entries is rewritten once, and
             ' its manifest id comes from the first entry. Metadata topics never enter the book.
-            If ((ThisTopic.TopicType = Topic.TopicTypeCode.Index) Or (ThisTopic.TopicType = Topic.TopicTypeCode.Cover) Or (ThisTopic.TopicType = Topic.TopicTypeCode.Toipc)) AndAlso Not EPUBManifest.ContainsKey(FileName) Then
+            If ((ThisTopic.TopicType = Topic.TopicTypeCode.Index) Or (ThisTopic.TopicType = Topic.TopicTypeCode.Cover) Or (ThisTopic.TopicType = Topic.TopicTypeCode.Topic)) AndAlso Not EPUBManifest.ContainsKey(FileName) Then
                 WriteLogDebug(2, "Processing file: " & FileName)
                 EPUBProcessAndCopyHTMLFiles(ThisTopic, FileName)
                 ' Cover and index get fixed ids that the spine refers to by name.
@@ -1262,7 +1262,7 @@ Module MobileHelp
         If ThisTopic.TopicType = Topic.TopicTypeCode.Cover Then
             TopicFile.WriteLine("<div id=""cover-image"">")
         Else
-            If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc Then
+            If ThisTopic.TopicType = Topic.TopicTypeCode.Topic Then
                 ' On a trial licence every normal topic starts with a generated notice; cover and
                 ' index do not.
                 If frmMain.ApplicationLicence.IsTrial = True Then
@@ -1561,7 +1561,7 @@ RunTimeError:
         For Each kvp As KeyValuePair(Of Integer, Topic) In BookTopics
             ThisTopic = kvp.Value
             'Get topics
-            If ThisTopic.TopicType = Topic.TopicTypeCode.Toipc Then
+            If ThisTopic.TopicType = Topic.TopicTypeCode.Topic Then
                 If ThisTopic.HasChildren Then
                     Line = "			<li data-icon=""plus""><a href=""#topics" & ThisTopic.Code & """><img src=""jquery/images/plus.png"" alt=""Sub Topics"" class=""ui-li-icon"">" & ThisTopic.Heading & "</a></li>"
                 Else
@@ -1696,16 +1696,16 @@ RunTimeError:
         CopyFilesWildcard(PublishingFolder, MHFolder, "*.css")
         WriteLogDebug(2, "Copying topic files (HTML) to: " & MHFolder)
 
-        Dim FileName, JumpTopFileName, JumpTopFile As String
+        Dim FileName, SourceFile, TargetFile As String
         Dim ThisTopic As Topic
         For Each kvp As KeyValuePair(Of Integer, Topic) In BookTopics
             ThisTopic = kvp.Value
             FileName = GetBaseHREF(ThisTopic.HREF)
             ' The cover is skipped, and metadata topics are never copied.
-            If (ThisTopic.TopicType = Topic.TopicTypeCode.Index) Or (ThisTopic.TopicType = Topic.TopicTypeCode.Toipc) Then
+            If (ThisTopic.TopicType = Topic.TopicTypeCode.Index) Or (ThisTopic.TopicType = Topic.TopicTypeCode.Topic) Then
                 If Not FileName = CoverFileName Then
                     WriteLogDebug(2, "Processing file: " & FileName)
-                    MHrocessAndCopyHTMLFiles(FileName, ThisTopic.Heading)
+                    MHProcessAndCopyHTMLFiles(FileName, ThisTopic.Heading)
                 End If
             End If
 
@@ -1715,23 +1715,23 @@ RunTimeError:
         ' The book's index page is processed when it exists, using the extension from the last
         ' HTML/PHP lookup.
         FileName = GetBaseHREF("indexpage." & DefaultExtension)
-        JumpTopFileName = PublishingFolder & SearchJsonFilename
-        JumpTopFile = MHFolder & SearchJsonFilename
+        SourceFile = PublishingFolder & SearchJsonFilename
+        TargetFile = MHFolder & SearchJsonFilename
         WriteLogDebug(2, "Copying search file  (" & SearchJsonFilename & ").")
         ' search.json must exist in the publishing folder; this copy has no existence check and
         ' throws without it.
-        My.Computer.FileSystem.CopyFile(JumpTopFileName, JumpTopFile, True)
+        My.Computer.FileSystem.CopyFile(SourceFile, TargetFile, True)
 
         If My.Computer.FileSystem.FileExists(PublishingFolder & FileName) Then
             WriteLogDebug(2, "Processing file: " & FileName)
-            MHrocessAndCopyHTMLFiles(FileName, "Index")
+            MHProcessAndCopyHTMLFiles(FileName, "Index")
         End If
 
-        JumpTopFileName = PublishingFolder & PHPRestrictFile
-        JumpTopFile = MHFolder & PHPRestrictFile
-        If My.Computer.FileSystem.FileExists(JumpTopFileName) Then
+        SourceFile = PublishingFolder & PHPRestrictFile
+        TargetFile = MHFolder & PHPRestrictFile
+        If My.Computer.FileSystem.FileExists(SourceFile) Then
             WriteLogDebug(2, "Copying PHP restrict file (" & PHPRestrictFile & ").")
-            My.Computer.FileSystem.CopyFile(JumpTopFileName, JumpTopFile, True)
+            My.Computer.FileSystem.CopyFile(SourceFile, TargetFile, True)
         End If
     End Sub
 
@@ -1739,7 +1739,7 @@ RunTimeError:
     ''' Writes one topic as a jQuery Mobile page, keeping any leading PHP block at the very top of
     ''' the file.
     ''' </summary>
-    Public Sub MHrocessAndCopyHTMLFiles(ByVal FileName As String, ByVal Title As String)
+    Public Sub MHProcessAndCopyHTMLFiles(ByVal FileName As String, ByVal Title As String)
 
         Dim Contents, PHPPreamble As String
 

@@ -9,7 +9,7 @@ Public Class Topic
     ''' which matches no member.
     ''' </summary>
     Public Enum TopicTypeCode As Integer
-        Toipc = 1
+        Topic = 1
         BasicMetadata = 2
         RoleMetadata = 3
         Cover = 4
