@@ -217,7 +217,7 @@ Module MobileHelp
                 TableMatch = HTMLTableMatches.Item(0)
                 HTMLTable = TableMatch.SubMatches(0)
 
-                Dim sName, sValue, sFileAs As String
+                Dim sName, sValue As String
                 Pattern = "<tr.*?>([\s\S]*?)</tr>"
                 WriteLogDebug(3, "Pattern String: " & Pattern)
                 RegExpr.Pattern = Pattern
@@ -497,15 +497,13 @@ Module MobileHelp
             Exit Sub
         End If
 
-        Dim Command As String
         Dim args As String
         Dim ReturnCode As Long
-        Command = GetTocExe
         args = "--file=""" & PublishingFolder & "\" & TocJsonFilename & """ --output=""" & TOCFile & """"
         WriteLogDebug(2, "gettoc Executable: " & GetTocExe)
         WriteLogDebug(2, "Arguments: " & args)
         ' Waits up to one minute; the exit code is only logged.
-        ReturnCode = CallExternalProcess(Command, args, 1)
+        ReturnCode = CallExternalProcess(GetTocExe, args, 1)
         WriteLogDebug(2, "GetTOC exit code: " & ReturnCode)
 
     End Sub
@@ -522,13 +520,9 @@ Module MobileHelp
         HasCover = False
         HasCustomStyleSheet = False
 
-        Dim StartPages As Boolean = False
-        Dim LastHREF As String = ""
-
         'Add top level Table of Contents pseudo-Topic
 
         Dim arrCSV() As String
-        Dim intCSVindex As Long = 1
         Dim ThisTopic As New Topic
         With ThisTopic
             ' Code 0 is reserved for this pseudo-topic. A TOC row with code 0, or any repeated
@@ -759,8 +753,6 @@ Module MobileHelp
     ''' </summary>
     Public Function EPUBCreateTocNcx() As Boolean
 
-        Dim RetVal As Boolean
-
         Dim BookTopicsLimited As New Dictionary(Of Integer, Topic)
         PlayOrder = New Dictionary(Of String, Long)
 
@@ -911,9 +903,7 @@ Module MobileHelp
         EPUBTocFile.Close()
         TocPageFile.Close()
 
-        RetVal = True
-
-        EPUBCreateTocNcx = RetVal
+        EPUBCreateTocNcx = True
 
     End Function
 
@@ -922,7 +912,6 @@ Module MobileHelp
     ''' returns True.
     ''' </summary>
     Public Function EPUBCreateMetadataOpf() As Boolean
-        Dim RetVal As Boolean
         Dim EPUBmetadataopfFileName As String = EPUBFolder & "metadata.opf"
         WriteLogDebug(2, "Writing to: " & EPUBmetadataopfFileName)
 
@@ -1024,9 +1013,7 @@ Module MobileHelp
         EPUBmetadataopfFile.WriteLine("</package>")
         EPUBmetadataopfFile.Close()
 
-        RetVal = True
-
-        EPUBCreateMetadataOpf = RetVal
+        EPUBCreateMetadataOpf = True
 
     End Function
 
@@ -1324,24 +1311,22 @@ Module MobileHelp
     Public Sub EPUBCreateZipFile()
         On Error GoTo ZipError
 
-        Dim ZipargString, ZipCommand As String
+        Dim ZipargString As String
         Dim ZipExe As String = My.Application.Info.DirectoryPath & "\7za.exe"
         Dim EPUBZipFile As String = TmpFolderName & "epub.zip"
         Dim FinalEPUBFile As String = PublishingFolder & EPUBFileName
-        Dim lRetCode As Long
         If Not My.Computer.FileSystem.FileExists(ZipExe) Then
             WriteLogDebug(1, "ERROR: 7Zip executable 7za..exe is not in application directory.")
             Exit Sub
         End If
 
-        ZipCommand = ZipExe
         ' The mimetype file goes in alone and first. It is stored uncompressed (-mx0) and without
         ' extra timestamp fields, so it is the first zip entry with its text stored as-is, as the
         ' ePUB container format requires.
         ZipargString = "a -tzip """ & EPUBZipFile & """ """ & EPUBMimetypeFileName & """ -mx0 -mtc=off"
         WriteLogDebug(2, "Command: " & ZipExe)
         WriteLogDebug(2, "ZIP Arguments: " & ZipargString)
-        lRetCode = CallExternalProcess(ZipCommand, ZipargString, 1)
+        CallExternalProcess(ZipExe, ZipargString, 1)
 
         ' Update mode adds everything else from the ePUB folder. The exclusion leaves the stored
         ' mimetype entry untouched. Neither exit code is checked: a failed zip only shows up when
@@ -1349,7 +1334,7 @@ Module MobileHelp
         ZipargString = "u """ & EPUBZipFile & """ """ & EPUBFolder & "*"" " & "-x!mimetype"
         WriteLogDebug(2, "Command: " & ZipExe)
         WriteLogDebug(2, "ZIP Arguments: " & ZipargString)
-        lRetCode = CallExternalProcess(ZipCommand, ZipargString, 1)
+        CallExternalProcess(ZipExe, ZipargString, 1)
 
         WriteLogDebug(1, "Copying ePUB file to: " & FinalEPUBFile)
         My.Computer.FileSystem.CopyFile(EPUBZipFile, FinalEPUBFile, True)
@@ -1528,7 +1513,6 @@ RunTimeError:
     ''' </summary>
     Public Sub MHCreateIndexHTML()
         Dim Line As String
-        Dim TopLevel, primes As Integer
         Dim ChildTopics As New Dictionary(Of String, String)
         Dim ThisTopic As Topic
         Dim IndexFileName As String = MHFolder & "index." & DefaultExtension
@@ -1554,10 +1538,6 @@ RunTimeError:
         IndexFile.WriteLine("</head>")
         IndexFile.WriteLine("<body>")
 
-        TopLevel = 0
-        primes = 0
-        Dim NavPointLevel As Integer = 1
-        Dim ThisPlayOrder As Integer = 1
         For Each kvp As KeyValuePair(Of Integer, Topic) In BookTopics
             ThisTopic = kvp.Value
             'Get topics
@@ -1742,10 +1722,6 @@ RunTimeError:
     Public Sub MHProcessAndCopyHTMLFiles(ByVal FileName As String, ByVal Title As String)
 
         Dim Contents, PHPPreamble As String
-
-        'Set flags for cover page
-        Dim IsCoverPage As Boolean
-        If FileName = CoverFileName Then IsCoverPage = True
 
         'Open source file for reading
         Dim TopicHTML As String
