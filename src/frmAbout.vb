@@ -14,7 +14,7 @@ Public Class frmAbout
     Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Icon and captions are set here from shared resources and settings, replacing the
         ' designer placeholders.
-        Icon = My.Resources.Resources.talnonias
+        Icon = My.Resources.talnonias
         Me.Text = "About " & sysvars.APP_NAME
         lblProduct.Text = sysvars.APP_NAME & "  v" & sysvars.APP_VERSION & " (" & CommonSysVars.BUILD_DATE.ToString("yyyy-MM-dd") & ")"
         lblEmail.Text = CommonSysVars.EMAIL
@@ -24,7 +24,7 @@ Public Class frmAbout
         lblCopyright.Text = "Copyright © Sam Sample 2007-" & Date.Now.Year.ToString()
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblEmail.LinkClicked
+    Private Sub lblEmail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblEmail.LinkClicked
         ' Opens the default mail client with the subject set to the app name plus " feedback".
         System.Diagnostics.Process.Start("mailto:" & CommonSysVars.EMAIL & "?subject=" & sysvars.APP_NAME & " feedback")
     End Sub
@@ -33,7 +33,7 @@ Public Class frmAbout
         System.Diagnostics.Process.Start(CommonSysVars.WEBSITE)
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked_2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDownload.LinkClicked
+    Private Sub lnkDownload_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDownload.LinkClicked
         System.Diagnostics.Process.Start(Constants.DOWNLOAD_ADDRESS)
     End Sub
 End Class

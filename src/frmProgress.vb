@@ -6,10 +6,10 @@ Public Class frmProgress
     End Sub
 
     Private Sub frmProgress_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Icon = My.Resources.Resources.talnonias
+        Icon = My.Resources.talnonias
     End Sub
 
-    Private Sub Button_OpenLofFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenLogFile.Click
+    Private Sub btnOpenLogFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenLogFile.Click
         Dim strLogFile As String
         strLogFile = Logs.FullLogFileName(Logs.strLogFileName)
         ' Opening the path through the shell shows the log in whatever program Windows associates

@@ -65,7 +65,6 @@ Public Class frmeBook
         '===================================================================
         'Get the Command Line String
         '===================================================================
-        Dim cDOSCommand As String
         Dim cDOSArguments As String
         ' Chr(34) is a double quote; wrapping the exe path keeps a path with spaces as one
         ' argument.
