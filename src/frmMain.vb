@@ -167,19 +167,19 @@ Public Class frmMain
         Logs.WriteLogDebug(1, "Processing Command Line Options...")
 
         ' /pf and /css are read only when /mh or /epub is present.
-        If General.CommandLineOptionExists("/mh") _
-            Or General.CommandLineOptionExists("/epub") _
+        If General.CommandLineOptionExists(Constants.CLO_MOBILE_HELP) _
+            Or General.CommandLineOptionExists(Constants.CLO_EPUB) _
         Then 'Either
-            If General.CommandLineOptionExists("/mh") Then Logs.WriteLogDebug(1, "    ... Option: /mh")
-            If General.CommandLineOptionExists("/epub") Then Logs.WriteLogDebug(1, "    ... Option: /epub")
-            If General.CommandLineOptionExists("/css") Then Logs.WriteLogDebug(1, "    ... Option: /css")
+            If General.CommandLineOptionExists(Constants.CLO_MOBILE_HELP) Then Logs.WriteLogDebug(1, "    ... Option: /mh")
+            If General.CommandLineOptionExists(Constants.CLO_EPUB) Then Logs.WriteLogDebug(1, "    ... Option: /epub")
+            If General.CommandLineOptionExists(Constants.CLO_EPUB_CSS) Then Logs.WriteLogDebug(1, "    ... Option: /css")
 
-            Dim PublishingFolder As String = General.GetCommandLineOption("/pf")
+            Dim PublishingFolder As String = General.GetCommandLineOption(Constants.CLO_PUBLISHING_FOLDER)
             Logs.WriteLogDebug(1, "    ... Publishing Folder: " & PublishingFolder)
             MobileHelp.Main(PublishingFolder _
-                            , General.CommandLineOptionExists("/epub") _
-                            , General.CommandLineOptionExists("/mh") _
-                            , General.CommandLineOptionExists("/css") _
+                            , General.CommandLineOptionExists(Constants.CLO_EPUB) _
+                            , General.CommandLineOptionExists(Constants.CLO_MOBILE_HELP) _
+                            , General.CommandLineOptionExists(Constants.CLO_EPUB_CSS) _
                             , False)
         End If
 
@@ -211,7 +211,7 @@ Public Class frmMain
     ''' The panel, its picture and its label each handle Click themselves, because a click on a
     ''' child control does not reach the panel.
     ''' </summary>
-    Private Sub Panel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlCreateEPub.Click
+    Private Sub pnlCreateEPub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlCreateEPub.Click
         frmeBook.Show()
     End Sub
 
